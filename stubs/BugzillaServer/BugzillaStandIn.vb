@@ -52,11 +52,6 @@ Public Class BugzillaStandIn
                 Return
             End Try
             Dim reply As String
-            If Not context.Request.Url.AbsolutePath.EndsWith("/xmlrpc.cgi") Then
-                context.Response.StatusCode = 404
-                context.Response.Close()
-                Continue Do
-            End If
             Try
                 Dim params As Object() = Nothing
                 Dim method As String
