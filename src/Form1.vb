@@ -30,20 +30,6 @@ Public Class Form1
 
 
 
-        Dim bugzilla As Bugzproxy.Server = New Bugzproxy.Server(Me.ServerName.Text.ToString, CUInt(Me.Port.Text.ToString), Me.Path.Text.ToString(), False, Nothing)
-        bugzilla.Login(Me.UserName.Text.ToString, Me.Password.Text.ToString, True)
-        Dim products As Integer() = bugzilla.GetAccessibleProductIds()
-        Dim prod As Bugzproxy.Product() = bugzilla.GetProducts(products)
-        Dim productToReportBugsAgainst As Integer = 0
-        For Each p As Bugzproxy.Product In prod
-            If (p.Name = Me.ProductName.Text.ToString) Then
-                ' If no name matches, the id stays 0; if several match, the last one wins.
-                productToReportBugsAgainst = p.Id
-            End If
-        Next
-        Dim product As Bugzproxy.Product = bugzilla.GetProduct(productToReportBugsAgainst)
-
-
         'Code for Logger
         mLogger = Welsanex.Utilities.Logging.Logger.Instance
         mLogger.RegisterObserver(New Welsanex.Utilities.Logging.FileLogger("TestTrackLog.txt", Me.LogDir.Text.ToString))
@@ -57,6 +43,18 @@ Public Class Form1
         Dim iCounter As Integer = 1
         Dim iProgBarLimit As Integer = 0
         Try
+            Dim bugzilla As Bugzproxy.Server = New Bugzproxy.Server(Me.ServerName.Text.ToString, CUInt(Me.Port.Text.ToString), Me.Path.Text.ToString(), False, Nothing)
+            bugzilla.Login(Me.UserName.Text.ToString, Me.Password.Text.ToString, True)
+            Dim products As Integer() = bugzilla.GetAccessibleProductIds()
+            Dim prod As Bugzproxy.Product() = bugzilla.GetProducts(products)
+            Dim productToReportBugsAgainst As Integer = 0
+            For Each p As Bugzproxy.Product In prod
+                If (p.Name = Me.ProductName.Text.ToString) Then
+                    ' If no name matches, the id stays 0; if several match, the last one wins.
+                    productToReportBugsAgainst = p.Id
+                End If
+            Next
+            Dim product As Bugzproxy.Product = bugzilla.GetProduct(productToReportBugsAgainst)
             ExcelConnection.Open()
             ExcelDataAdapter.Fill(ExcelDataSet, "Bugs")
             Me.ProgressBar1.Maximum = ExcelDataSet.Tables(0).Rows.Count
@@ -77,7 +75,7 @@ Public Class Form1
 
                 Catch ex1 As Exception
                     ' Padded to nine characters like "[Success]" so log lines align.
-                    strResult = String.Format("{0}:{1}", "[Failed ]", strResult)
+                    strResult = String.Format("{0}:{1}.Cause:{2}", "[Failed ]", strResult, ex1.Message)
                 Finally
                     Me.RecordSummary.Text = strResult
                     ' Lets the progress bar and labels repaint, since the loop blocks the UI

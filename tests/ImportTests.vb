@@ -30,10 +30,10 @@ Public Class ImportTests
     ''' Fills Form1's fields as a user would, leaving the form's defaults for product, component,
     ''' login and QA contact, and clicks Start Import.
     ''' </summary>
-    Private Function Import(ByVal workbook As String) As Form1
+    Private Function Import(ByVal workbook As String, Optional ByVal password As String = "secret") As Form1
         Dim form As New Form1()
         form.Show()
-        Dim fields As New Dictionary(Of String, String) From {{"FilePath", workbook}, {"ServerName", "localhost"}, {"Port", CStr(mPort)}, {"Password", "secret"}, {"LogDir", LogDir}}
+        Dim fields As New Dictionary(Of String, String) From {{"FilePath", workbook}, {"ServerName", "localhost"}, {"Port", CStr(mPort)}, {"Password", password}, {"LogDir", LogDir}}
         For Each field As KeyValuePair(Of String, String) In fields
             form.Controls.Find(field.Key, True)(0).Text = field.Value
         Next
@@ -52,7 +52,7 @@ Public Class ImportTests
             Assert.True(description.IndexOf("Open the login page and click Login") < description.IndexOf("Comments :"))
             Assert.True(description.IndexOf("Comments :") < description.IndexOf("Seen on every browser"))
             Dim lines As String() = LogLines()
-            Assert.Equal({"[Success]:Login button does nothing", "[Failed ]:Report total is wrong", "[Success]:Typo on help page"},
+            Assert.Equal({"[Success]:Login button does nothing", "[Failed ]:Report total is wrong.Cause:Conversion from type 'DBNull' to type 'String' is not valid.", "[Success]:Typo on help page"},
                          lines.Skip(lines.Length - 3).Select(Function(line) line.Substring(line.IndexOf("["))))
             Assert.Equal("3 / 3", form.Controls.Find("ProgressCount", True)(0).Text)
             Dim button As Control = form.Controls.Find("Button2", True)(0)
@@ -62,11 +62,16 @@ Public Class ImportTests
     End Sub
 
     <Fact>
-    Public Sub AMissingWorkbookIsLogged()
+    Public Sub AMissingWorkbookOrAFailedLoginIsLoggedAndTheFormCanStartAgain()
         Using form As Form1 = Import(LogDir & "missing.xls")
             Assert.Contains("Failed to read data from excel file.Cause:", LogLines().Last())
-            Assert.Empty(mServer.Bugs)
         End Using
+        Using form As Form1 = Import(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "Bugs.xls"), "wrong")
+            Assert.EndsWith("The username or password you entered is not valid.", LogLines().Last())
+            Assert.True(form.Controls.Find("Button2", True)(0).Enabled)
+            Assert.True(form.Controls.Find("Panel1", True)(0).Enabled)
+        End Using
+        Assert.Empty(mServer.Bugs)
     End Sub
 
 End Class

@@ -21,6 +21,12 @@ Public Class LoggingTests
     End Sub
 
     <Fact>
+    Public Sub MessagesLoggedFromSeveralThreadsAtOnceAreAllWritten()
+        Parallel.For(0, 200, Sub(i) mLogger.AddMessageToLogFile("thread message {0}", MessageSeverity.Information, i))
+        Assert.Equal(200, LogLines().Count(Function(line) line.Contains("   thread message ")))
+    End Sub
+
+    <Fact>
     Public Sub EachFileMethodReachesOnlyItsOwnKindOfFileLogger()
         mLogger.RegisterObserver(New AssociationFileLogger("Associations.txt", LogDir))
         mLogger.AddMessageToAssociationFile("association {0}", MessageSeverity.Information, 1)

@@ -114,24 +114,30 @@ Namespace Welsanex.Utilities.Logging
 
         Private Sub ToFile(ByVal Message As String)
 
-            ' Append mode creates the file if it is missing. The writer is opened before the Try,
-            ' so an open failure goes straight to the caller.
-            Dim sw As StreamWriter = New StreamWriter(LogFilePath & LogFilename, True)
+            ' The lock is per instance, so concurrent calls on this object take turns opening the
+            ' file.
+            SyncLock (mLock)
 
-            Try
-                If TimeStampEntries Then
-                    ' Uses local time in the current culture's short date and time formats, so the
-                    ' stamp has minute resolution and its layout varies by culture.
-                    sw.WriteLine(DateTime.Now.ToShortDateString & " " & DateTime.Now.ToShortTimeString & "   " & Message)
-                Else
-                    sw.WriteLine(Message)
-                End If
+                ' Append mode creates the file if it is missing. The writer is opened before the Try,
+                ' so an open failure goes straight to the caller.
+                Dim sw As StreamWriter = New StreamWriter(LogFilePath & LogFilename, True)
 
-            Finally
-                If sw IsNot Nothing Then
-                    sw.Close()
-                End If
-            End Try
+                Try
+                    If TimeStampEntries Then
+                        ' Uses local time in the current culture's short date and time formats, so the
+                        ' stamp has minute resolution and its layout varies by culture.
+                        sw.WriteLine(DateTime.Now.ToShortDateString & " " & DateTime.Now.ToShortTimeString & "   " & Message)
+                    Else
+                        sw.WriteLine(Message)
+                    End If
+
+                Finally
+                    If sw IsNot Nothing Then
+                        sw.Close()
+                    End If
+                End Try
+
+            End SyncLock
 
         End Sub
 
