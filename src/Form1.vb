@@ -1,6 +1,5 @@
 Imports System.Data.OleDb
 Imports Bugzproxy
-Imports System.Text
 Public Class Form1
     Protected mLogger As Welsanex.Utilities.Logging.Logger
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -17,8 +16,7 @@ Public Class Form1
         ' Severity and ResolvedBy.
         Dim ExcelQuery As String = "Select * From [Bugs$]"
 
-        Dim sbSummary As New StringBuilder(String.Empty)
-        Dim sbTemp As String
+        Dim strDescription As String
 
         Dim ExcelCommand As New OleDbCommand(ExcelQuery, ExcelConnection)
 
@@ -35,7 +33,7 @@ Public Class Form1
         mLogger.RegisterObserver(New Welsanex.Utilities.Logging.FileLogger("TestTrackLog.txt", Me.LogDir.Text.ToString))
         mLogger.AddMessageToLogFile(Me.ProductName.Text.ToString + " TestTrack Logging started initialising at {0}", Welsanex.Utilities.Logging.MessageSeverity.Information, DateTime.Now)
         strResult = String.Empty
-        sbTemp = String.Empty
+        strDescription = String.Empty
         Dim strLineSep As String = vbNewLine.ToString + "--------------------------------------------------" + vbNewLine.ToString
 
         ' Starts at 1 to match ProgressBar1.Minimum = 1, so the first row sets Value 1 and the
@@ -69,8 +67,8 @@ Public Class Form1
                     iCounter += 1
                     ' The body is the repro steps, a dashed separator line, "Comments :", another
                     ' separator line, then the comments.
-                    sbTemp = String.Format("{0}{1}Comments :{2}{3}", row("ReproSteps"), strLineSep, strLineSep, row("Comments"))
-                    Dim newBug As Bugzproxy.Bug = product.CreateBug("", Me.ComponentName.Text.ToString, row("FixBy"), "Windows", "Other", row("Title"), sbTemp, row("Priority"), row("Severity"), "NEW", "---", row("ResolvedBy"), Nothing, Me.QAContactName.Text.ToString)
+                    strDescription = String.Format("{0}{1}Comments :{2}{3}", row("ReproSteps"), strLineSep, strLineSep, row("Comments"))
+                    Dim newBug As Bugzproxy.Bug = product.CreateBug("", Me.ComponentName.Text.ToString, row("FixBy"), "Windows", "Other", row("Title"), strDescription, row("Priority"), row("Severity"), "NEW", "---", row("ResolvedBy"), Nothing, Me.QAContactName.Text.ToString)
                     strResult = String.Format("{0}:{1}", "[Success]", strResult)
 
                 Catch ex1 As Exception
