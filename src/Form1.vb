@@ -8,7 +8,7 @@ Public Class Form1
         ' runs the message loop mid-import.
         Me.Button2.Enabled = False
         Me.Panel1.Enabled = False
-        Dim ExcelCn As String = "Provider=Microsoft.Jet.OleDb.4.0;data source=" + Me.FilePath.Text.ToString + ";Extended Properties=Excel 8.0;"
+        Dim ExcelCn As String = "Provider=Microsoft.Jet.OleDb.4.0;data source=" + Me.FilePath.Text + ";Extended Properties=Excel 8.0;"
 
         Dim ExcelConnection As New OleDbConnection(ExcelCn)
         Dim strResult As String
@@ -30,24 +30,24 @@ Public Class Form1
 
         'Code for Logger
         mLogger = Welsanex.Utilities.Logging.Logger.Instance
-        mLogger.RegisterObserver(New Welsanex.Utilities.Logging.FileLogger("TestTrackLog.txt", Me.LogDir.Text.ToString))
-        mLogger.AddMessageToLogFile(Me.ProductName.Text.ToString + " TestTrack Logging started initialising at {0}", Welsanex.Utilities.Logging.MessageSeverity.Information, DateTime.Now)
+        mLogger.RegisterObserver(New Welsanex.Utilities.Logging.FileLogger("TestTrackLog.txt", Me.LogDir.Text))
+        mLogger.AddMessageToLogFile(Me.ProductName.Text + " TestTrack Logging started initialising at {0}", Welsanex.Utilities.Logging.MessageSeverity.Information, DateTime.Now)
         strResult = String.Empty
         strDescription = String.Empty
-        Dim strLineSep As String = vbNewLine.ToString + "--------------------------------------------------" + vbNewLine.ToString
+        Dim strLineSep As String = vbNewLine + "--------------------------------------------------" + vbNewLine
 
         ' Starts at 1 to match ProgressBar1.Minimum = 1, so the first row sets Value 1 and the
         ' last sets Value = Maximum.
         Dim iCounter As Integer = 1
         Dim iProgBarLimit As Integer = 0
         Try
-            Dim bugzilla As Bugzproxy.Server = New Bugzproxy.Server(Me.ServerName.Text.ToString, CUInt(Me.Port.Text.ToString), Me.Path.Text.ToString(), False, Nothing)
-            bugzilla.Login(Me.UserName.Text.ToString, Me.Password.Text.ToString, True)
+            Dim bugzilla As Bugzproxy.Server = New Bugzproxy.Server(Me.ServerName.Text, CUInt(Me.Port.Text), Me.Path.Text, False, Nothing)
+            bugzilla.Login(Me.UserName.Text, Me.Password.Text, True)
             Dim products As Integer() = bugzilla.GetAccessibleProductIds()
             Dim prod As Bugzproxy.Product() = bugzilla.GetProducts(products)
             Dim productToReportBugsAgainst As Integer = 0
             For Each p As Bugzproxy.Product In prod
-                If (p.Name = Me.ProductName.Text.ToString) Then
+                If (p.Name = Me.ProductName.Text) Then
                     ' If no name matches, the id stays 0; if several match, the last one wins.
                     productToReportBugsAgainst = p.Id
                 End If
@@ -68,7 +68,7 @@ Public Class Form1
                     ' The body is the repro steps, a dashed separator line, "Comments :", another
                     ' separator line, then the comments.
                     strDescription = String.Format("{0}{1}Comments :{2}{3}", row("ReproSteps"), strLineSep, strLineSep, row("Comments"))
-                    Dim newBug As Bugzproxy.Bug = product.CreateBug("", Me.ComponentName.Text.ToString, row("FixBy"), "Windows", "Other", row("Title"), strDescription, row("Priority"), row("Severity"), "NEW", "---", row("ResolvedBy"), Nothing, Me.QAContactName.Text.ToString)
+                    Dim newBug As Bugzproxy.Bug = product.CreateBug("", Me.ComponentName.Text, row("FixBy"), "Windows", "Other", row("Title"), strDescription, row("Priority"), row("Severity"), "NEW", "---", row("ResolvedBy"), Nothing, Me.QAContactName.Text)
                     strResult = String.Format("{0}:{1}", "[Success]", strResult)
 
                 Catch ex1 As Exception
