@@ -68,7 +68,7 @@ Public Class Form1
                     ' The body is the repro steps, a dashed separator line, "Comments :", another
                     ' separator line, then the comments.
                     strDescription = String.Format("{0}{1}Comments :{2}{3}", row("ReproSteps"), strLineSep, strLineSep, row("Comments"))
-                    Dim newBug As Bugzproxy.Bug = product.CreateBug("", Me.ComponentName.Text, row("FixBy"), "Windows", "Other", row("Title"), strDescription, row("Priority"), row("Severity"), "NEW", "---", row("ResolvedBy"), Nothing, Me.QAContactName.Text)
+                    product.CreateBug("", Me.ComponentName.Text, row("FixBy"), "Windows", "Other", row("Title"), strDescription, row("Priority"), row("Severity"), "NEW", "---", row("ResolvedBy"), Nothing, Me.QAContactName.Text)
                     strResult = String.Format("{0}:{1}", "[Success]", strResult)
 
                 Catch ex1 As Exception
