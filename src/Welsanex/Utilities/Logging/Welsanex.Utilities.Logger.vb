@@ -64,13 +64,13 @@ Namespace Welsanex.Utilities.Logging
 
                     Dim ILoggerFound As Boolean = False
 
-                    For Each ILogger As ILogger In mObservers
+                    For Each RegisteredObserver As ILogger In mObservers
 
                         ' TypeName compares only the class name, so the first registered object of
                         ' each type is the one kept.
                         Select Case TypeName(Observer)
 
-                            Case TypeName(ILogger)
+                            Case TypeName(RegisteredObserver)
 
                                 ILoggerFound = True 'Observer already exists for our Subject
                                 Exit For
@@ -120,9 +120,9 @@ Namespace Welsanex.Utilities.Logging
 
             ' Targets run in registration order. An exception from one target stops the remaining
             ' targets from receiving the message.
-            For Each ILogger As ILogger In mObservers
+            For Each Observer As ILogger In mObservers
 
-                ILogger.ProcessLogMessage(logMessage, MessageSeverity)
+                Observer.ProcessLogMessage(logMessage, MessageSeverity)
 
             Next
 
@@ -132,12 +132,12 @@ Namespace Welsanex.Utilities.Logging
 
             Dim logMessage As String = String.Format(Message, parameterValues)
 
-            For Each ILogger As ILogger In mObservers
+            For Each Observer As ILogger In mObservers
 
                 ' TypeOf also matches subclasses of FileLogger. AssociationFileLogger does not
                 ' inherit FileLogger, so it is excluded here.
-                If TypeOf (ILogger) Is FileLogger Then
-                    ILogger.ProcessLogMessage(logMessage, MessageSeverity)
+                If TypeOf (Observer) Is FileLogger Then
+                    Observer.ProcessLogMessage(logMessage, MessageSeverity)
                 End If
 
             Next
@@ -148,10 +148,10 @@ Namespace Welsanex.Utilities.Logging
 
             Dim logMessage As String = String.Format(Message, parameterValues)
 
-            For Each ILogger As ILogger In mObservers
+            For Each Observer As ILogger In mObservers
 
-                If TypeOf (ILogger) Is AssociationFileLogger Then
-                    ILogger.ProcessLogMessage(logMessage, MessageSeverity)
+                If TypeOf (Observer) Is AssociationFileLogger Then
+                    Observer.ProcessLogMessage(logMessage, MessageSeverity)
                 End If
 
             Next
