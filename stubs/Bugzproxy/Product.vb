@@ -24,13 +24,13 @@ Public Class Product
         End Get
     End Property
 
-    Public Function CreateBug(ByVal [alias] As String, ByVal component As String, ByVal version As String, ByVal opSys As String, ByVal platform As String, ByVal summary As String, ByVal description As String, ByVal priority As String, ByVal severity As String, ByVal status As String, ByVal targetMilestone As String, ByVal assignedTo As String, ByVal cc As String(), ByVal qaContact As String) As Bug
+    Public Sub CreateBug(ByVal [alias] As String, ByVal component As String, ByVal version As String, ByVal opSys As String, ByVal platform As String, ByVal summary As String, ByVal description As String, ByVal priority As String, ByVal severity As String, ByVal status As String, ByVal targetMilestone As String, ByVal assignedTo As String, ByVal cc As String(), ByVal qaContact As String)
         Dim fields As New Dictionary(Of String, Object) From {
             {"product", mName}, {"alias", [alias]}, {"component", component}, {"version", version},
             {"op_sys", opSys}, {"platform", platform}, {"summary", summary}, {"description", description},
             {"priority", priority}, {"severity", severity}, {"status", status},
             {"target_milestone", targetMilestone}, {"assigned_to", assignedTo}, {"cc", cc}, {"qa_contact", qaContact}}
-        Return New Bug(CInt(mServer.Invoke("Bug.create", fields)("id")))
-    End Function
+        mServer.Invoke("Bug.create", fields)
+    End Sub
 
 End Class
